@@ -81,7 +81,7 @@ Public Class OP_Chartsearch : Inherits System.Web.UI.Page
         Else
             grdPatients.DataSource = dt
             grdPatients.DataBind()
-            RunScript("ShowError('Warning','No chart issue found')")
+            RunScript("ShowError('Warning','No chart issue found');")
         End If
         RunScript("dateload();")
     End Sub

@@ -9,6 +9,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class mrd_chartsearch_aspx
         Inherits Global.OP_Chartsearch
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -222,9 +223,9 @@ Namespace ASP
             Dim container As IDataItemContainer
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             container = CType(target.BindingContainer, IDataItemContainer)
-            ' DataItemIndex counts rows across the whole bound source, not within the page. With
-            ' PageSize 15, the first row of the second page has index 15 and shows 16.
-            target.SetDataBoundString(0, Convert.ToString(container.DataItemIndex + 1, CultureInfo.CurrentCulture))
+            ' The number runs on across pages: with PageSize 15, the first row of the second page
+            ' shows 16. Mono's DataItemIndex counts within the page, as DisplayIndex does.
+            target.SetDataBoundString(0, Convert.ToString(Me.grdPatients.PageIndex * Me.grdPatients.PageSize + container.DisplayIndex + 1, CultureInfo.CurrentCulture))
         End Sub
 
         <DebuggerNonUserCode()>
