@@ -14,10 +14,9 @@ fi
 (cd src && npm ci --no-audit --no-fund >/dev/null)
 dotnet build src/App.vbproj -nologo -v q
 
-pkill -f "fastcgi-server4.exe /applications=/:$root/src/" || true
+pkill -f "fastcgi-mono-server4.exe /applications=/:$root/src/" || true
 [ -f /tmp/chartsearch-nginx.pid ] && nginx -p "$root/" -c conf/nginx.conf -s stop 2>/dev/null || true
 nohup fastcgi-mono-server4 /applications=/:"$root/src/" /socket=tcp:127.0.0.1:9001 >/tmp/chartsearch-fastcgi.log 2>&1 &
-sleep 1
 nginx -p "$root/" -c conf/nginx.conf
 
 url=http://127.0.0.1:8080/MRD/Chartsearch.aspx
