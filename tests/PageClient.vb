@@ -6,20 +6,19 @@ Imports System.Text.RegularExpressions
 ' page's form fields back, as a browser does.
 Public Class PageClient
 
-    Public Const Site As String = "http://127.0.0.1:8080/MRD/Chartsearch.aspx"
+    Private Const Site As String = "http://127.0.0.1:8080/MRD/Chartsearch.aspx"
     Private ReadOnly client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
     Private url As String
     Public Html As String
 
-    Public Function Open(Optional ByVal query As String = "") As String
+    Public Sub Open(Optional ByVal query As String = "")
         url = Site & query
         Html = client.GetStringAsync(url).Result
-        Return Html
-    End Function
+    End Sub
 
     ' Posts the form with the given fields changed (name, value, name, value ...); async posts it
     ' as the UpdatePanel's partial postback.
-    Public Function Post(ByVal async As Boolean, ParamArray changes() As String) As String
+    Public Sub Post(ByVal async As Boolean, ParamArray changes() As String)
         Dim fields As New Dictionary(Of String, String)
         For Each input As Match In Regex.Matches(Html, "<input [^>]*>")
             If Attr(input.Value, "name") <> "" AndAlso Not Regex.IsMatch(input.Value, "type=""submit""|disabled=") Then
@@ -37,8 +36,7 @@ Public Class PageClient
         End If
         request.Content = New FormUrlEncodedContent(fields)
         Html = client.SendAsync(request).Result.Content.ReadAsStringAsync().Result
-        Return Html
-    End Function
+    End Sub
 
     Public Shared Function Attr(ByVal tag As String, ByVal name As String) As String
         Return WebUtility.HtmlDecode(Regex.Match(tag, " " & name & "=""([^""]*)""").Groups(1).Value)
