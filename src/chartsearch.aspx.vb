@@ -46,14 +46,13 @@ Public Class OP_Chartsearch : Inherits System.Web.UI.Page
     End Sub
     Private Sub SearchAdvance()
         Dim objMRDchrtIssue As New Cylaza.Mediware.CAS.Domain.MRDChartIssueBLL
-        Dim CriteQury As String
-        CriteQury = ""
-        Dim dt As New DataTable
+        Dim criteria As String
+        Dim dt As DataTable
         Dim objpatientbll As New Cylaza.Mediware.CAS.Domain.PatientBLL
-        CriteQury = " RECORDREQUISITION.RRC_MHCODE ='" & IIf(Session.Item("HoCode") <> Nothing, Session.Item("HoCode"), "") & "'"
+        criteria = " RECORDREQUISITION.RRC_MHCODE ='" & IIf(Session.Item("HoCode") <> Nothing, Session.Item("HoCode"), "") & "'"
 
         If Request("Pt_No") <> "" Then
-            txtPatientID.Value = Request("Pt_No").ToString
+            txtPatientID.Value = Request("Pt_No")
             txtPatientID.Disabled = True
         Else
             txtPatientID.Disabled = False
@@ -64,17 +63,17 @@ Public Class OP_Chartsearch : Inherits System.Web.UI.Page
             Dim ptNo As String
             ptNo = objpatientbll.PatientNumberConvert(txtPatientID.Value.Trim)
             txtPatientID.Value = ptNo 'PatientNumberConvert With Leading Zeros
-            CriteQury = CriteQury & " and RECORDREQUISITION.pt_no like '%" + ptNo.Replace("'", "''") + "%'"
+            criteria = criteria & " and RECORDREQUISITION.pt_no like '%" + ptNo.Replace("'", "''") + "%'"
         End If
         If txtPatientName.Value.Trim <> "" Then
-            CriteQury = CriteQury & " and  upper(trim(PATIENT.PTC_PTNAME)) like '%" & txtPatientName.Value.ToUpper.Replace("'", "''") & "%'"
+            criteria = criteria & " and  upper(trim(PATIENT.PTC_PTNAME)) like '%" & txtPatientName.Value.ToUpper.Replace("'", "''") & "%'"
         End If
 
         If txtdate.Value <> "" Then
-            CriteQury = CriteQury & " and to_char(RECORDREQUISITION.rrd_date,'dd/mm/yyyy') ='" & txtdate.Value.Replace("'", "''") & "'"
+            criteria = criteria & " and to_char(RECORDREQUISITION.rrd_date,'dd/mm/yyyy') ='" & txtdate.Value.Replace("'", "''") & "'"
         End If
 
-        dt = objMRDchrtIssue.SearchchartIssue(CriteQury)
+        dt = objMRDchrtIssue.SearchChartIssue(criteria)
         If dt.Rows.Count > 0 Then
             grdPatients.DataSource = dt
             grdPatients.DataBind()

@@ -3,7 +3,7 @@ Imports System.Globalization
 Imports Cylaza.Mediware.CAS.Domain
 Imports Xunit
 
-' SearchchartIssue with the criteria that the page's SearchAdvance builds, on rows of hospital TST.
+' SearchChartIssue with the criteria that the page's SearchAdvance builds, on rows of hospital TST.
 Public Class DomainTests
 
     Private Shared ReadOnly Today As Date = Date.Today
@@ -18,7 +18,7 @@ Public Class DomainTests
     End Sub
 
     Private Shared Function Search(ByVal criteria As String) As DataTable
-        Return New MRDChartIssueBLL().SearchchartIssue(" RECORDREQUISITION.RRC_MHCODE ='TST'" & criteria)
+        Return New MRDChartIssueBLL().SearchChartIssue(" RECORDREQUISITION.RRC_MHCODE ='TST'" & criteria)
     End Function
 
     <Theory>
@@ -26,13 +26,13 @@ Public Class DomainTests
     <InlineData(" and RECORDREQUISITION.pt_no like '%980001%'", "First")>
     <InlineData(" and  upper(trim(PATIENT.PTC_PTNAME)) like '%O''BRIEN DOMAIN%'", "Second")>
     <InlineData(" and RECORDREQUISITION.pt_no like '%nobody%'", "")>
-    Public Sub SearchchartIssue_KeepsTheRowsThatMatch(ByVal criteria As String, ByVal descriptions As String)
+    Public Sub SearchChartIssue_KeepsTheRowsThatMatch(ByVal criteria As String, ByVal descriptions As String)
         Dim found = Search(criteria).Rows.Cast(Of DataRow).Select(Function(r) r("RRC_DESC").ToString())
         Assert.Equal(descriptions, String.Join(",", found))
     End Sub
 
     <Fact>
-    Public Sub SearchchartIssue_MatchesTheDateAsDayMonthYearText()
+    Public Sub SearchChartIssue_MatchesTheDateAsDayMonthYearText()
         Dim day = Today.AddDays(-2).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
         Dim row = Search(" and to_char(RECORDREQUISITION.rrd_date,'dd/mm/yyyy') ='" & day & "'").Rows.Cast(Of DataRow).Single()
         Assert.Equal("Second", row("RRC_DESC"))
@@ -41,7 +41,7 @@ Public Class DomainTests
     End Sub
 
     <Fact>
-    Public Sub SearchchartIssue_GivesThePatientsTitleAndTheColumnsThePageBinds()
+    Public Sub SearchChartIssue_GivesThePatientsTitleAndTheColumnsThePageBinds()
         Dim row = Search(" and RECORDREQUISITION.pt_no like '%980001%'").Rows(0)
         Assert.Equal("Mr.", row("SAC_ALIAS"))
         Assert.Equal("Alpha Domaintest", row("PTC_PTNAME"))

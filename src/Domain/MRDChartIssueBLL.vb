@@ -7,7 +7,7 @@ Namespace Cylaza.Mediware.CAS.Domain
 
         ' The chart issues (record requisitions) that match the criteria, a condition on
         ' RECORDREQUISITION and PATIENT that the caller builds, with the columns the page binds.
-        Public Function SearchchartIssue(ByVal criteria As String) As DataTable
+        Public Function SearchChartIssue(ByVal criteria As String) As DataTable
             Dim sql As String = "SELECT RECORDREQUISITION.PT_NO AS ""PT_NO"", PATIENT.PTC_PTNAME AS ""PTC_PTNAME""," &
                 " SALUTATION.SAC_ALIAS AS ""SAC_ALIAS"", RECORDREQUISITION.RRC_DESC AS ""RRC_DESC""," &
                 " to_char(RECORDREQUISITION.RRD_DATE, 'dd/mm/yyyy') AS ""RRD_DATES"", RECORDREQUISITION.RRD_DATE AS ""RRD_DATE""," &
