@@ -157,42 +157,30 @@ Namespace ASP
             Me.PatientSearch = ctrl
             ctrl.TemplateControl = Me
             ctrl.ID = "PatientSearch"
-            Dim dateBox, patientIdBox, patientNameBox As HtmlInputText
-            Dim searchButton As Button
-            Dim clearButton As HtmlButton
-            Dim pageField As HtmlInputHidden
             Dim parser As IParserAccessor = ctrl
             ' Literal spans here begin the same chain: 0 + 469 = 469, then 469 + 278 = 747, 747 +
             ' 318 = 1065, 1065 + 556 = 1621 and 1621 + 298 = 1919. That chain continues at 1919 in
             ' the form builder and at 2512 in the render method, so these offsets must stay in
             ' markup order.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 469, True))
-            dateBox = __BuildControltxtdate()
-            parser.AddParsedSubObject(dateBox)
+            parser.AddParsedSubObject(__BuildControltxtdate())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(469, 278, True))
-            patientIdBox = __BuildControltxtPatientID()
-            parser.AddParsedSubObject(patientIdBox)
+            parser.AddParsedSubObject(__BuildControltxtPatientID())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(747, 318, True))
-            patientNameBox = __BuildControltxtPatientName()
-            parser.AddParsedSubObject(patientNameBox)
+            parser.AddParsedSubObject(__BuildControltxtPatientName())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                                <td style=""width:12%;"">" & vbCrLf & "                                  "))
-            searchButton = __BuildControlbtnPatientSearch()
-            parser.AddParsedSubObject(searchButton)
+            parser.AddParsedSubObject(__BuildControlbtnPatientSearch())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    </td>" & vbCrLf & "                                <td style=""width:12%;"">" & vbCrLf & "                                  " & vbCrLf & "                                      "))
-            clearButton = __BuildControlbtnClear()
-            parser.AddParsedSubObject(clearButton)
+            parser.AddParsedSubObject(__BuildControlbtnClear())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1065, 556, True))
-            pageField = __BuildControlhdnpage()
-            parser.AddParsedSubObject(pageField)
+            parser.AddParsedSubObject(__BuildControlhdnpage())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1621, 298, True))
             Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control4(ByVal __ctrl As TableItemStyle)
-            Dim style As TableItemStyle = __ctrl
-            Dim height As Unit = New Unit(30.0, UnitType.Pixel)
-            style.Height = height
+            __ctrl.Height = New Unit(30.0, UnitType.Pixel)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -277,9 +265,7 @@ Namespace ASP
         End Function
 
         Public Sub __DataBind__control15(ByVal sender As Object, ByVal e As EventArgs)
-            Dim container As IDataItemContainer
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-            container = CType(target.BindingContainer, IDataItemContainer)
             target.SetDataBoundString(0, Convert.ToString(Me.Eval("RR_SLNO"), CultureInfo.CurrentCulture))
         End Sub
 
@@ -294,9 +280,7 @@ Namespace ASP
         End Function
 
         Public Sub __DataBinding__control16(ByVal sender As Object, ByVal e As EventArgs)
-            Dim container As IDataItemContainer
             Dim target As Label = CType(sender, Label)
-            container = CType(target.BindingContainer, IDataItemContainer)
             ' Periods are stripped from SAC_ALIAS before ". " is appended, so an alias with or
             ' without a trailing period yields the same title. "Mr." and "Mr" both give "Mr. "
             ' before PTC_PTNAME. A DBNull alias reads as empty, leaving a leading ". ".
@@ -377,9 +361,7 @@ Namespace ASP
             ctrl.AutoGenerateColumns = False
             ctrl.GridLines = GridLines.None
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "margin-top:0px;")
-            Dim grid As GridView = ctrl
-            Dim width As Unit = New Unit(100.0, UnitType.Percentage)
-            grid.Width = width
+            ctrl.Width = New Unit(100.0, UnitType.Percentage)
             ' An empty result still shows the header row, so column titles stay visible after a
             ' search with no matches.
             ctrl.ShowHeaderWhenEmpty = True
@@ -397,25 +379,20 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.ID = "SearchListDiv"
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "height: auto; margin-top:5px;  overflow: auto;")
-            Dim grid As GridView
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        "))
-            grid = __BuildControlgrdPatients()
-            parser.AddParsedSubObject(grid)
+            parser.AddParsedSubObject(__BuildControlgrdPatients())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
             Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control3(ByVal __ctrl As Control)
-            Dim searchDiv, listDiv As HtmlGenericControl
             Dim parser As IParserAccessor = __ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    "))
-            searchDiv = __BuildControlPatientSearch()
-            parser.AddParsedSubObject(searchDiv)
+            parser.AddParsedSubObject(__BuildControlPatientSearch())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    <!--End of Search Div-->" & vbCrLf & "                    "))
-            listDiv = __BuildControlSearchListDiv()
-            parser.AddParsedSubObject(listDiv)
+            parser.AddParsedSubObject(__BuildControlSearchListDiv())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    </div>" & vbCrLf & "                " & vbCrLf & "                "))
         End Sub
 
@@ -466,19 +443,13 @@ Namespace ASP
             Dim ctrl As HtmlForm = New HtmlForm()
             Me.frmPatientSearch = ctrl
             ctrl.ID = "frmPatientSearch"
-            Dim scriptManager As ScriptManager
-            Dim progress As UpdateProgress
-            Dim panel As UpdatePanel
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "        "))
-            scriptManager = __BuildControlScriptManger1()
-            parser.AddParsedSubObject(scriptManager)
+            parser.AddParsedSubObject(__BuildControlScriptManger1())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1919, 593, True))
-            progress = __BuildControlUpdateProgess1()
-            parser.AddParsedSubObject(progress)
+            parser.AddParsedSubObject(__BuildControlUpdateProgess1())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "         " & vbCrLf & "            "))
-            panel = __BuildControlUpdatePanel1()
-            parser.AddParsedSubObject(panel)
+            parser.AddParsedSubObject(__BuildControlUpdatePanel1())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                  </div>" & vbCrLf & "    " & vbCrLf & vbCrLf & "    "))
             Return ctrl
         End Function
@@ -488,9 +459,8 @@ Namespace ASP
             ' Culture is set before any control is built, so formatting during construction and
             ' binding uses it.
             Me.InitializeCulture()
-            Dim form As HtmlForm = __BuildControlfrmPatientSearch()
             Dim parser As IParserAccessor = __ctrl
-            parser.AddParsedSubObject(form)
+            parser.AddParsedSubObject(__BuildControlfrmPatientSearch())
             ' The render delegate replaces default child rendering. Markup before and after the
             ' form comes from the resource string and the literal writes in __Render__control1, so
             ' the form must not also be rendered elsewhere.
